@@ -8,6 +8,7 @@ Module Module1
         Dim i As Integer
         Dim p1 As System.Drawing.Pen
 		
+        Dim old() As Image = {SVGCom.Picture1.Image, SVGCom.Picture1.BackgroundImage, SVGCom.Picture2.Image}
 		SVGCom.Picture1.Image = New System.Drawing.Bitmap( SVGCom.Picture1.Width, SVGCom.Picture1.Height)
 		SVGCom.Picture2.Image = New System.Drawing.Bitmap( SVGCom.Picture2.Width,SVGCom.Picture2.Height)
 
@@ -42,6 +43,12 @@ Module Module1
 		' erasing the grid.
 		SVGCom.Picture1.BackgroundImage = SVGCom.Picture1.Image
 		SVGCom.Picture1.Image =Nothing
+        g1.Dispose()
+        g2.Dispose()
+        p1.Dispose()
+        For Each img As Image In old
+            If Not img Is Nothing Then img.Dispose()
+        Next
 		
 		' X is fixed at one point per pixel column, and GrPr only rewrites Y.
 		For i = 0 To 700
@@ -79,7 +86,9 @@ Module Module1
         Dim j, i As Integer
         Dim p1 As Pen
 	
+        Dim old As Image = SVGCom.Picture1.Image
 		SVGCom.Picture1.Image = New System.Drawing.Bitmap( SVGCom.Picture1.Width, SVGCom.Picture1.Height)
+        If Not old Is Nothing Then old.Dispose()
 
         Dim g1 As Graphics = Graphics.FromImage(SVGCom.Picture1.Image)
 		
@@ -95,7 +104,8 @@ Module Module1
                     ' grid row.
                     LinXY(701 - GrMax + j).Y = CSng((YB(i, 0) - GrDt(i, j)) * YB(i, 1))
                 Next
-                g1.DrawLines(p1, LinXY)
+                ' Only the points that hold samples; a line needs two.
+                If GrMax > 1 Then g1.DrawLines(p1, LinXY.Skip(701 - GrMax).ToArray())
             Else
                 For j = 0 To 700
                     ' The full buffer is read as a ring starting at GrPoint. With GrPoint=5, x=0
@@ -105,6 +115,8 @@ Module Module1
                 g1.DrawLines(p1, LinXY)
             End If
         Next
+        g1.Dispose()
+        p1.Dispose()
 
 	End Sub
 

@@ -86,6 +86,7 @@ Public Class SVGComTests
         GrPr()
         Assert.True(Shows(f.Picture1.Image, 699, 30, Color.Blue))
         Assert.True(Shows(f.Picture1.Image, 700, 90, Color.Blue))
+        Assert.All(Enumerable.Range(0, 301), Sub(y) Assert.True(Shows(f.Picture1.Image, 350, y, Color.Empty)))
         GrMax = 701
         GrPoint = 5
         GrDt(0, 5) = 7200
