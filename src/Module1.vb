@@ -102,7 +102,7 @@ Module Module1
                     ' With fewer than 701 samples they are right-aligned, so the last one lands at
                     ' x=700. E.g. 7200 with VScrollBar1 at 0 gives (7350-7200)*0.2 = 30, the first
                     ' grid row.
-                    LinXY(701 - GrMax + j).Y = CSng((YB(i, 0) - GrDt(i, j)) * YB(i, 1))
+                    LinXY(701 - GrMax + j).Y = (YB(i, 0) - GrDt(i, j)) * YB(i, 1)
                 Next
                 ' Only the points that hold samples; a line needs two.
                 If GrMax > 1 Then g1.DrawLines(p1, LinXY.Skip(701 - GrMax).ToArray())
@@ -110,7 +110,7 @@ Module Module1
                 For j = 0 To 700
                     ' The full buffer is read as a ring starting at GrPoint. With GrPoint=5, x=0
                     ' shows sample 5 and x=696 shows sample 0.
-                    LinXY(j).Y = CInt(CSng((YB(i, 0) - GrDt(i, ((j + GrPoint) Mod 701))) * YB(i, 1)))
+                    LinXY(j).Y = CInt((YB(i, 0) - GrDt(i, ((j + GrPoint) Mod 701))) * YB(i, 1))
                 Next
                 g1.DrawLines(p1, LinXY)
             End If
