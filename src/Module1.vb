@@ -3,7 +3,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Module Module1
 	
-	Sub Skeel()
+	Sub DrawScale()
 		 'グラフ範囲
         Dim i As Integer
         Dim p1 As System.Drawing.Pen

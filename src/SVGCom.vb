@@ -1,10 +1,10 @@
 Public Class SVGCom
-    ' The legend labels of channels 0 to 3, which Skeel colours.
+    ' The legend labels of channels 0 to 3, which DrawScale colours.
     Public Label1() As Label
 
     Private Sub SVGCom_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Label1 = New Label() {_Label1_0, _Label1_1, _Label1_2, _Label1_3}
-        Skeel()
+        DrawScale()
         Try
             SerialPort1.Open()
             Timer1.Enabled = True
@@ -14,7 +14,7 @@ Public Class SVGCom
     End Sub
 
     Private Sub VScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles VScrollBar1.ValueChanged, VScrollBar2.ValueChanged
-        Skeel()
+        DrawScale()
         GrPr()
     End Sub
 

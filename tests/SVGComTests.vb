@@ -42,7 +42,7 @@ Public Class SVGComTests
         Return CType(img, Bitmap).GetPixel(x, y).ToArgb() = c.ToArgb()
     End Function
 
-    ' True where the top row of the scale shows these labels, drawn as Skeel draws them.
+    ' True where the top row of the scale shows these labels, drawn as DrawScale draws them.
     Private Shared Function TopRow(ByVal f As SVGCom, ByVal piezo As String, ByVal speed As String) As Boolean
         Dim b As New Bitmap(f.Picture2.Width, 30)
         Using g = Graphics.FromImage(b)
